@@ -610,8 +610,12 @@ Public Class Form1
     End Sub
 
     Private Sub mItemUploadProg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mItemUploadProg.Click
-        ' Shell starts the batch file and returns without waiting for it to finish.
-        Shell("c:\cygwin\uploadprog.bat", AppWinStyle.MinimizedFocus)
+        ' duplicate function to the toolbar's Upload Program button
+        wSystemComm.UploadJob()
+    End Sub
+
+    Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem18.Click
+        wHelp.OpenHelp()
     End Sub
 
 #End Region

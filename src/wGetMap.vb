@@ -408,7 +408,7 @@ Module wGetMap
                     buildingInterval = edgeLength(Map(child).eIndex(n))
                     ' Returns at once, so no later check runs for this map.
                     If buildingInterval < 6.0 Then
-                        VerifyMap = addWarn(VerifyMap, "nodes are too close: " & m & " and " & CStr(Map(child).eIndex(n)))
+                        VerifyMap = addWarn(VerifyMap, "nodes are too close: " & m & " and " & CStr(Map(child).neighbors(n)))
                         Exit Function
                     End If
                 Next n
