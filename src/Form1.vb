@@ -116,9 +116,9 @@ Public Class Form1
         Dim i, dx, dy As Integer
 
         ' check whether a map is loaded when redraw panel
-        If stateMapLoaded = False Then
-            ' Nothing is drawn until a map loads. Node clicking is only enabled after a load, so
-            ' screenX is filled before any hit test.
+        If stateMapLoaded = False Or wGetMap.NN = 0 Then
+            ' Nothing is drawn until a map with nodes loads. Node clicking is only enabled after a
+            ' load, so screenX is filled before any hit test.
             Exit Sub
         End If
 
@@ -128,8 +128,7 @@ Public Class Form1
         maxX = wGetMap.Map(1).x
         minY = wGetMap.Map(1).y
         maxY = wGetMap.Map(1).y
-        ' Node 1 seeds both the minimum and the maximum, so the ElseIf cannot miss a value. Map is
-        ' read from index 1 even when NN is 0.
+        ' Node 1 seeds both the minimum and the maximum, so the ElseIf cannot miss a value.
         For i = 2 To wGetMap.NN
             If wGetMap.Map(i).x < minX Then
                 minX = wGetMap.Map(i).x
@@ -152,10 +151,11 @@ Public Class Form1
         offsety = 30
 
         ' A map whose nodes all share one x (or one y), including a single-node map, gives a zero
-        ' span here. With Panel1 at 848x416 the plot area runs x 50..788 and y 30..376; for x from
+        ' span, whose ratio stays 0 so that the nodes line up at the left (or bottom) edge.
+        ' With Panel1 at 848x416 the plot area runs x 50..788 and y 30..376; for x from
         ' 0 to 10, ratiox = 738 / 10 = 73.8 px per unit, and x = 5 lands at pixel 419.
-        ratiox = (dx - offsetx) / (maxX - minX)
-        ratioy = (dy - offsety) / (maxY - minY)
+        If maxX > minX Then ratiox = (dx - offsetx) / (maxX - minX)
+        If maxY > minY Then ratioy = (dy - offsety) / (maxY - minY)
 
         ' screenX and screenY are 1-based like Map, and index 0 is unused. They are rebuilt on
         ' every paint, and the mouse handlers hit-test against the values from the last paint.
@@ -330,7 +330,7 @@ Public Class Form1
 
         ' An empty FileName means the dialog was cancelled.
         If OpenFileDialog1.FileName = "" Then Exit Sub
-        OpenFileDialog1.OpenFile()
+        OpenFileDialog1.OpenFile().Close()
 
         ' VerifyData returns an empty string on success, or otherwise the message to show.
         projFile = wGetMap.VerifyData(OpenFileDialog1.FileName, 0)

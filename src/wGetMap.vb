@@ -328,6 +328,7 @@ Module wGetMap
                     If Not (Char.IsNumber(testchar) Or Char.IsWhiteSpace(testchar) _
                     Or CStr(testchar) = "." Or CStr(testchar) = "+" Or CStr(testchar) = "-" _
                     Or CStr(testchar) = "e" Or CStr(testchar) = "E") Then
+                        sr.Close()
                         Return "invalid character in file: " & testchar
                     End If
                 Next
@@ -339,11 +340,13 @@ Module wGetMap
                     testchar = TmpLine.Chars(i)
                     If Not (Char.IsNumber(testchar) Or Char.IsWhiteSpace(testchar) _
                     Or CStr(testchar) = "." Or CStr(testchar) = "+" Or CStr(testchar) = "-") Then
+                        sr.Close()
                         Return "invalid character in file: " & testchar
                     End If
                 Next
             Loop
         End If
+        sr.Close()
         Return ""
     End Function
 
@@ -488,8 +491,9 @@ Module wGetMap
         Next m
 
         initFlgArray(NodeFlags, NN, 10000)
-        ' Walk starts from node 1. Any node still at 10000 afterwards cannot be reached.
-        GetDist(NodeFlags, 1, 0)
+        ' Walk starts from node 1, if the map has one. Any node still at 10000 afterwards cannot be
+        ' reached.
+        If NN > 0 Then GetDist(NodeFlags, 1, 0)
 
         For m = 1 To NN
             If NodeFlags(m) = 10000 Then
@@ -501,8 +505,8 @@ Module wGetMap
 
     ''' <summary>
     ''' Turn at midNode when going fromNode→midNode→toNode. c is the counterclockwise change of
-    ''' heading: π/2 is "L", 3π/2 is "R", 0 is "F", π is "B", anything else within TOL of none of
-    ''' these is "-".
+    ''' heading: π/2 is "L", 3π/2 is "R", 0 (or 2π) is "F", π is "B", anything else within TOL of
+    ''' none of these is "-".
     ''' </summary>
     Public Function getTurn(ByVal fromNode As Integer, ByVal midNode As Integer, ByVal toNode As Integer) As String
         Dim fromNode1, fromNode2, toNode1, toNode2, a, b As Double
@@ -517,7 +521,7 @@ Module wGetMap
             Return "R"
         ElseIf Math.Abs(c - Math.PI / 2.0) < TOL Then
             Return "L"
-        ElseIf Math.Abs(c) < TOL Then
+        ElseIf Math.Abs(c) < TOL Or Math.Abs(c - 2 * Math.PI) < TOL Then
             Return "F"
         ElseIf Math.Abs(c - Math.PI) < TOL Then
             Return "B"

@@ -31,11 +31,11 @@ Public Class JobTests
         Return GetType(Form1).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic)
     End Function
 
-    ''' <summary>Loads the T map into a started form, as OpenMapWrapper does, and paints it.</summary>
-    Private Shared Function PaintedForm() As Form1
+    ''' <summary>Loads a map into a started form, as OpenMapWrapper does, and paints it.</summary>
+    Private Shared Function PaintedForm(Optional ByVal map As String = TMap) As Form1
         Dim form As New Form1
         Raise(form, "OnLoad", EventArgs.Empty)
-        Dim file As String = WriteMap(TMap)
+        Dim file As String = WriteMap(map)
         Assert.Equal("", wGetMap.VerifyData(file, 0))
         Assert.Equal("", wGetMap.ReadMap(file))
         Assert.True(String.IsNullOrEmpty(wGetMap.VerifyMap()))
@@ -81,6 +81,9 @@ Public Class JobTests
         Assert.Equal({50, form.Panel1.Width - 60}, {sx(1), sx(4)})
         Assert.Equal(sx(2), sx(3))
         Assert.Equal({form.Panel1.Height - 40, 30}, {sy(2), sy(3)})
+        ' A corridor whose nodes share one x still draws, at the left edge.
+        sx = Field("screenX").GetValue(PaintedForm("2 1 1 1  0 0 0  0 20 0  1 2 10  1  1 10"))
+        Assert.Equal({50, 50}, {sx(1), sx(2)})
     End Sub
 
     <Fact>

@@ -58,6 +58,12 @@ Public Class MapRuleTests
     End Sub
 
     <Fact>
+    Public Sub GetTurnGoesForwardWhereRoundingLowersTheSecondHeading()
+        JobTests.LoadMap("3 2 1 0  0 0 0  3 2 0  12 8 0  1 2 10  2 3 10  1")
+        Assert.Equal("F", wGetMap.getTurn(1, 2, 3))
+    End Sub
+
+    <Fact>
     Public Sub LookupsRefuseWhatThePathCannotUse()
         JobTests.LoadMap(T)
         Assert.Equal(-1, wGetMap.NodeToOpen(2))
