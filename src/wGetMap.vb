@@ -209,7 +209,6 @@ Module wGetMap
             ReDim newMap(i).widthE(6)
         Next
 
-        Dim e1 As Integer
         ReDim newEdges(M)
         For i = 1 To M
             ' NumType below 2 rejects zero, negative and fractional node numbers.
@@ -235,25 +234,24 @@ Module wGetMap
             newEdges(i).w = tmpInputArray(iArrayIndex)
             iArrayIndex = iArrayIndex + 1
 
-            e1 = i
             ' Zero was already rejected above, so only the upper bound is left to check.
-            If newEdges(e1).b > N Or newEdges(e1).e > N Then
+            If newEdges(i).b > N Or newEdges(i).e > N Then
                 ReadMap = "Indexing error of edge " & i & ": not existing node"
                 Exit Function
             End If
             'NeighCnt is 1 more than the coordinate index of the free slot
             'first subscript is the index of the node
             'second subscript is the coordinate of the neighbor
-            growNeighbors(newMap(newEdges(e1).b))
-            newMap(newEdges(e1).b).neighCnt = newMap(newEdges(e1).b).neighCnt + 1
-            newMap(newEdges(e1).b).neighbors(newMap(newEdges(e1).b).neighCnt) = newEdges(e1).e
-            newMap(newEdges(e1).b).eIndex(newMap(newEdges(e1).b).neighCnt) = i
-            newMap(newEdges(e1).b).widthE(newMap(newEdges(e1).b).neighCnt) = newEdges(e1).w
-            growNeighbors(newMap(newEdges(e1).e))
-            newMap(newEdges(e1).e).neighCnt = newMap(newEdges(e1).e).neighCnt + 1
-            newMap(newEdges(e1).e).neighbors(newMap(newEdges(e1).e).neighCnt) = newEdges(e1).b
-            newMap(newEdges(e1).e).eIndex(newMap(newEdges(e1).e).neighCnt) = i
-            newMap(newEdges(e1).e).widthE(newMap(newEdges(e1).e).neighCnt) = newEdges(e1).w
+            growNeighbors(newMap(newEdges(i).b))
+            newMap(newEdges(i).b).neighCnt = newMap(newEdges(i).b).neighCnt + 1
+            newMap(newEdges(i).b).neighbors(newMap(newEdges(i).b).neighCnt) = newEdges(i).e
+            newMap(newEdges(i).b).eIndex(newMap(newEdges(i).b).neighCnt) = i
+            newMap(newEdges(i).b).widthE(newMap(newEdges(i).b).neighCnt) = newEdges(i).w
+            growNeighbors(newMap(newEdges(i).e))
+            newMap(newEdges(i).e).neighCnt = newMap(newEdges(i).e).neighCnt + 1
+            newMap(newEdges(i).e).neighbors(newMap(newEdges(i).e).neighCnt) = newEdges(i).b
+            newMap(newEdges(i).e).eIndex(newMap(newEdges(i).e).neighCnt) = i
+            newMap(newEdges(i).e).widthE(newMap(newEdges(i).e).neighCnt) = newEdges(i).w
         Next
 
         ReDim newOpens(O)
@@ -278,7 +276,7 @@ Module wGetMap
                 ReadMap = "Indexing error of blockage " & i & ": not existing edge"
                 Exit Function
             End If
-            newBlocks(i).e = CInt(tmpInputArray(iArrayIndex))
+            newBlocks(i).e = tmpInputArray(iArrayIndex)
             iArrayIndex = iArrayIndex + 1
 
             ' The distance is not checked here; VerifyMap checks it against the edge length.
@@ -355,13 +353,12 @@ Module wGetMap
     ''' spaces. Returns empty when nothing is found.
     ''' </summary>
     Public Function VerifyMap() As String
-        Dim a, fromNode1, fromNode2 As Double
-        Dim ub, toNode1, toNode2 As Double
+        Dim a, fromX, fromY As Double
+        Dim b, toX, toY As Double
         Dim EdgeWarn(3) As Integer
-        Dim child, NeighBuildingCnt, k, l, m, n As Integer
+        Dim NeighBuildingCnt, k, l, m, n As Integer
         Dim x, y, buildingInterval As Double
-        Dim wDeg2Rad, wTolerance As Double
-        wTolerance = TOL
+        Dim angle As Double
 
         NeighBuildingCnt = 0
         For k = 1 To NN
@@ -387,7 +384,7 @@ Module wGetMap
             ' An open must be an end point with exactly one edge.
             If Map(Opens(k)).neighCnt > 1 Then
                 VerifyMap = addWarn(VerifyMap, "Invalid map since opening " & k & " at node " _
-                     & CStr(Opens(k)) & " is located at an interior point.")
+                     & Opens(k) & " is located at an interior point.")
             End If
             If Map(Opens(k)).neighCnt = 0 Then
                 VerifyMap = addWarn(VerifyMap, "Open " & k & " is at a zero degree node (node " _
@@ -402,39 +399,38 @@ Module wGetMap
         Next k
 
         For m = 1 To NN
-            child = m
-            If Map(child).neighCnt > 3 Then
-                VerifyMap = addWarn(VerifyMap, "Node " & CStr(m) & " is having too large degree")
+            If Map(m).neighCnt > 3 Then
+                VerifyMap = addWarn(VerifyMap, "Node " & m & " is having too large degree")
             End If
-            If Map(child).neighCnt > 1 Then
-                For n = 1 To Map(child).neighCnt
-                    buildingInterval = edgeLength(Map(child).eIndex(n))
+            If Map(m).neighCnt > 1 Then
+                For n = 1 To Map(m).neighCnt
+                    buildingInterval = edgeLength(Map(m).eIndex(n))
                     ' Returns at once, so no later check runs for this map.
                     If buildingInterval < 6.0 Then
-                        VerifyMap = addWarn(VerifyMap, "nodes are too close: " & m & " and " & CStr(Map(child).neighbors(n)))
+                        VerifyMap = addWarn(VerifyMap, "nodes are too close: " & m & " and " & Map(m).neighbors(n))
                         Exit Function
                     End If
                 Next n
                 ' Angles are measured against the first neighbor. Every other neighbor must sit at
                 ' 90, 180 or 270 degrees, within 0.1 rad, and each angle may be used only once.
-                fromNode1 = Map(Map(child).neighbors(1)).x - Map(child).x
-                fromNode2 = Map(Map(child).neighbors(1)).y - Map(child).y
-                a = GetAngle(fromNode1, fromNode2)
+                fromX = Map(Map(m).neighbors(1)).x - Map(m).x
+                fromY = Map(Map(m).neighbors(1)).y - Map(m).y
+                a = GetAngle(fromX, fromY)
                 For n = 1 To 3
                     EdgeWarn(n) = 0
                 Next n
-                For n = 2 To Map(child).neighCnt
-                    toNode1 = Map(Map(child).neighbors(n)).x - Map(child).x
-                    toNode2 = Map(Map(child).neighbors(n)).y - Map(child).y
-                    ub = GetAngle(toNode1, toNode2)
-                    ' Adding 2π keeps the remainder non-negative. For example a=3π/2 and ub=0 give
+                For n = 2 To Map(m).neighCnt
+                    toX = Map(Map(m).neighbors(n)).x - Map(m).x
+                    toY = Map(Map(m).neighbors(n)).y - Map(m).y
+                    b = GetAngle(toX, toY)
+                    ' Adding 2π keeps the remainder non-negative. For example a=3π/2 and b=0 give
                     ' π/2.
-                    wDeg2Rad = (ub - a + 2 * Math.PI) Mod (2 * Math.PI)
-                    If Math.Abs(wDeg2Rad - Math.PI / 2.0) < 0.1 And EdgeWarn(1) = 0 Then
+                    angle = (b - a + 2 * Math.PI) Mod (2 * Math.PI)
+                    If Math.Abs(angle - Math.PI / 2.0) < 0.1 And EdgeWarn(1) = 0 Then
                         EdgeWarn(1) = 1
-                    ElseIf Math.Abs(wDeg2Rad - Math.PI) < 0.1 And EdgeWarn(2) = 0 Then
+                    ElseIf Math.Abs(angle - Math.PI) < 0.1 And EdgeWarn(2) = 0 Then
                         EdgeWarn(2) = 1
-                    ElseIf Math.Abs(wDeg2Rad - 3 * Math.PI / 2.0) < 0.1 And EdgeWarn(3) = 0 Then
+                    ElseIf Math.Abs(angle - 3 * Math.PI / 2.0) < 0.1 And EdgeWarn(3) = 0 Then
                         EdgeWarn(3) = 1
                     Else
                         VerifyMap = addWarn(VerifyMap, "the edges at node " & m & " have complicated angle")
@@ -448,7 +444,7 @@ Module wGetMap
             ' Rise over horizontal length. For example a height change of 2 over length 10 is 0.2
             ' and gives a warning.
             If Math.Abs(Map(Edges(l).e).z - Map(Edges(l).b).z) / edgeLength(l) > 0.1 Then
-                VerifyMap = addWarn(VerifyMap, "Large slope at edge (" & CStr(Edges(l).b) & ", " & CStr(Edges(l).e) & ")")
+                VerifyMap = addWarn(VerifyMap, "Large slope at edge (" & Edges(l).b & ", " & Edges(l).e & ")")
             End If
             If Edges(l).w > 12.0 Then
                 VerifyMap = addWarn(VerifyMap, "Edge " & l & " is too wide")
@@ -460,9 +456,9 @@ Module wGetMap
         For k = 1 To NE
             For l = k + 1 To NE
                 If edgeSame(k, l) Then
-                    VerifyMap = addWarn(VerifyMap, "Edges " & k & "(" & CStr(Edges(k).b) & ", " _
-                                & CStr(Edges(k).e) & ")" & " and " & l & "(" & CStr(Edges(l).b) _
-                                & ", " & CStr(Edges(l).e) & ")" & " are the same")
+                    VerifyMap = addWarn(VerifyMap, "Edges " & k & "(" & Edges(k).b & ", " _
+                                & Edges(k).e & ")" & " and " & l & "(" & Edges(l).b _
+                                & ", " & Edges(l).e & ")" & " are the same")
                 End If
             Next l
         Next k
@@ -471,11 +467,11 @@ Module wGetMap
         initFlgArray(EdgeFlags, NE, 0)
         For m = 1 To NB
             x = edgeLength(Blocks(m).e)
-            If (Blocks(m).d < 6 - wTolerance) And Blocks(m).d < x Then
+            If (Blocks(m).d < 6 - TOL) And Blocks(m).d < x Then
                 VerifyMap = addWarn(VerifyMap, "Blockage " & m & " is too close to node " _
                         & Edges(Blocks(m).e).b)
             End If
-            If (x - Blocks(m).d < 6 - wTolerance) And Blocks(m).d < x Then
+            If (x - Blocks(m).d < 6 - TOL) And Blocks(m).d < x Then
                 VerifyMap = addWarn(VerifyMap, "Blockage " & m & " is too close to node " _
                         & Edges(Blocks(m).e).e)
             End If
@@ -509,13 +505,13 @@ Module wGetMap
     ''' none of these is "-".
     ''' </summary>
     Public Function getTurn(ByVal fromNode As Integer, ByVal midNode As Integer, ByVal toNode As Integer) As String
-        Dim fromNode1, fromNode2, toNode1, toNode2, a, b As Double
-        fromNode1 = Map(midNode).x - Map(fromNode).x
-        fromNode2 = Map(midNode).y - Map(fromNode).y
-        toNode1 = Map(toNode).x - Map(midNode).x
-        toNode2 = Map(toNode).y - Map(midNode).y
-        a = GetAngle(fromNode1, fromNode2)
-        b = GetAngle(toNode1, toNode2)
+        Dim fromX, fromY, toX, toY, a, b As Double
+        fromX = Map(midNode).x - Map(fromNode).x
+        fromY = Map(midNode).y - Map(fromNode).y
+        toX = Map(toNode).x - Map(midNode).x
+        toY = Map(toNode).y - Map(midNode).y
+        a = GetAngle(fromX, fromY)
+        b = GetAngle(toX, toY)
         Dim c As Double = (b - a + 2 * Math.PI) Mod (2 * Math.PI)
         If Math.Abs(c - 3 * Math.PI / 2.0) < TOL Then
             Return "R"
@@ -549,12 +545,12 @@ Module wGetMap
     ''' </summary>
     Private Sub GetDist(ByVal Flgs() As Integer, ByVal initN As Integer, ByVal NVal As Integer)
         Dim it As Integer
-        Dim temp2 As Integer
+        Dim neighbor As Integer
         Flgs(initN) = NVal
         For it = 1 To Map(initN).neighCnt
-            temp2 = Map(initN).neighbors(it)
-            If Flgs(temp2) > NVal + 1 Then
-                GetDist(NodeFlags, Map(initN).neighbors(it), NVal + 1)
+            neighbor = Map(initN).neighbors(it)
+            If Flgs(neighbor) > NVal + 1 Then
+                GetDist(Flgs, neighbor, NVal + 1)
             End If
         Next it
     End Sub
@@ -650,7 +646,7 @@ Module wGetMap
         If originWarn = "" Then
             Return "$" & toAdd
         Else
-            Return originWarn & Chr(13) & "  " & toAdd
+            Return originWarn & vbCr & "  " & toAdd
         End If
     End Function
 
@@ -746,13 +742,13 @@ Module wGetMap
     Public Sub SavePathFile(ByVal FileName As String)
         Dim i As Integer
         Dim sw As StreamWriter = New StreamWriter(FileName)
-        sw.Write("int PathSize = " & ActSize - 1 & ";" & Chr(13))
+        sw.Write("int PathSize = " & ActSize - 1 & ";" & vbCr)
         sw.Write("char * Path = """)
         For i = 3 To ActSize
             sw.Write(Act(i))
         Next i
         sw.Write(""";")
-        sw.Write(Chr(13))
+        sw.Write(vbCr)
         sw.Close()
     End Sub
 
