@@ -357,7 +357,7 @@ Module wGetMap
         Dim b, toX, toY As Double
         Dim EdgeWarn(3) As Integer
         Dim NeighBuildingCnt, k, l, m, n As Integer
-        Dim x, y, buildingInterval As Double
+        Dim x, buildingInterval As Double
         Dim angle As Double
 
         NeighBuildingCnt = 0
