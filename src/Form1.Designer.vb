@@ -20,7 +20,7 @@ Partial Class Form1
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents tbbOpenJob As System.Windows.Forms.ToolBarButton
     Friend WithEvents ttbOpenMap As System.Windows.Forms.ToolBarButton
-    Friend WithEvents mFExit As System.Windows.Forms.MenuItem
+    Friend WithEvents mFUsers As System.Windows.Forms.MenuItem
     Friend WithEvents tbbPathCalc As System.Windows.Forms.ToolBarButton
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
     Friend WithEvents MenuItem19 As System.Windows.Forms.MenuItem
@@ -92,7 +92,7 @@ Partial Class Form1
         Me.MenuItem15 = New System.Windows.Forms.MenuItem
         Me.MenuItem12 = New System.Windows.Forms.MenuItem
         Me.MenuItem22 = New System.Windows.Forms.MenuItem
-        Me.mFExit = New System.Windows.Forms.MenuItem
+        Me.mFUsers = New System.Windows.Forms.MenuItem
         Me.MenuItem19 = New System.Windows.Forms.MenuItem
         Me.MenuItem20 = New System.Windows.Forms.MenuItem
         Me.MenuItem21 = New System.Windows.Forms.MenuItem
@@ -147,7 +147,7 @@ Partial Class Form1
         '
         Me.MenuItem1.Enabled = False
         Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem5, Me.MenuItem8, Me.MenuItem11, Me.MenuItem12, Me.mFExit, Me.MenuItem21})
+        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem5, Me.MenuItem8, Me.MenuItem11, Me.MenuItem12, Me.mFUsers, Me.MenuItem21})
         Me.MenuItem1.Text = "File"
         '
         'MenuItem5
@@ -209,11 +209,11 @@ Partial Class Form1
         Me.MenuItem22.Index = 0
         Me.MenuItem22.Text = ""
         '
-        'mFExit
+        'mFUsers
         '
-        Me.mFExit.Index = 4
-        Me.mFExit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem19, Me.MenuItem20})
-        Me.mFExit.Text = "Users"
+        Me.mFUsers.Index = 4
+        Me.mFUsers.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem19, Me.MenuItem20})
+        Me.mFUsers.Text = "Users"
         '
         'MenuItem19
         '

@@ -45,8 +45,7 @@ Public Class Form1
 
     Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         ' The case numbers are positions in ToolBar1.Buttons as added in the designer. Reordering,
-        ' adding or removing a button shifts every case below it, and LockFunction depends on the
-        ' same positions.
+        ' adding or removing a button shifts every case below it.
         Select Case ToolBar1.Buttons.IndexOf(e.Button)
             Case 0 'new proj
 
@@ -111,7 +110,6 @@ Public Class Form1
         Dim brushPath As New SolidBrush(Color.FromArgb(255, 255, 0, 0))
         Dim pointNum As New PointF(10, 10)
         Dim rectNode As New Rectangle
-        Dim rectBlock As New RectangleF
 
         Dim i, dx, dy As Integer
 
@@ -193,21 +191,21 @@ Public Class Form1
 
         'draw blockages
         rectNode.Width = 16
-        rectNode.Width = 16
-        Dim X1, Y1 As Integer, X2, Y2, dist2tl As Double
+        rectNode.Height = 16
+        Dim nodeB, nodeE As Integer, X2, Y2, edgeLen As Double
         Dim vecX, vecY, vecZ As Double
         ' A blockage sits at distance d along its edge, measured from the edge's b node. For an
         ' edge from (0,0,0) to (3,4,0), the length is 5; with d = 2.5 the mark goes at (1.5, 2).
         ' The length includes z, but only x and y are placed.
         For i = 1 To wGetMap.NB
-            X1 = wGetMap.Edges(wGetMap.Blocks(i).e).b
-            Y1 = wGetMap.Edges(wGetMap.Blocks(i).e).e
-            vecX = wGetMap.Map(Y1).x - wGetMap.Map(X1).x
-            vecY = wGetMap.Map(Y1).y - wGetMap.Map(X1).y
-            vecZ = wGetMap.Map(Y1).z - wGetMap.Map(X1).z
-            dist2tl = Math.Sqrt(vecX * vecX + vecY * vecY + vecZ * vecZ)
-            vecX = vecX / dist2tl
-            vecY = vecY / dist2tl
+            nodeB = wGetMap.Edges(wGetMap.Blocks(i).e).b
+            nodeE = wGetMap.Edges(wGetMap.Blocks(i).e).e
+            vecX = wGetMap.Map(nodeE).x - wGetMap.Map(nodeB).x
+            vecY = wGetMap.Map(nodeE).y - wGetMap.Map(nodeB).y
+            vecZ = wGetMap.Map(nodeE).z - wGetMap.Map(nodeB).z
+            edgeLen = Math.Sqrt(vecX * vecX + vecY * vecY + vecZ * vecZ)
+            vecX = vecX / edgeLen
+            vecY = vecY / edgeLen
             X2 = wGetMap.Map(wGetMap.Edges(wGetMap.Blocks(i).e).b).x + vecX * wGetMap.Blocks(i).d
             Y2 = wGetMap.Map(wGetMap.Edges(wGetMap.Blocks(i).e).b).y + vecY * wGetMap.Blocks(i).d
             rectNode.X = offsetx + CInt(Math.Round(ratiox * (X2 - minX), 0)) - 8
@@ -321,7 +319,7 @@ Public Class Form1
     Private Sub OpenMapWrapper()
         ' open a map file, and read it from disk
 
-        Dim projFile As String
+        Dim dataError As String
 
         Dim OpenFileDialog1 As New OpenFileDialog
         OpenFileDialog1.DefaultExt = "*.txt"
@@ -333,9 +331,9 @@ Public Class Form1
         OpenFileDialog1.OpenFile().Close()
 
         ' VerifyData returns an empty string on success, or otherwise the message to show.
-        projFile = wGetMap.VerifyData(OpenFileDialog1.FileName, 0)
-        If projFile <> "" Then
-            MsgBox("error when reading " + OpenFileDialog1.FileName + vbCr + "  " + projFile)
+        dataError = wGetMap.VerifyData(OpenFileDialog1.FileName, 0)
+        If dataError <> "" Then
+            MsgBox("error when reading " + OpenFileDialog1.FileName + vbCr + "  " + dataError)
             OpenFileDialog1.Dispose()
             OpenFileDialog1 = Nothing
         Else
@@ -422,23 +420,23 @@ Public Class Form1
             wGetMap.iPathNode(wGetMap.iPathNodeSize) = iNodeClicked
             txtPathNodeDisp.Text = txtPathNodeDisp.Text + ", " + CStr(iNodeClicked)
 
-            Dim eid As Integer
+            Dim iBlock As Integer
             ' ActSize moves in step with iPathNodeSize. Act(1) is ">" for the start, Act(2) is the
             ' first forward move, and each later Act(k) is the turn taken at node k-1, worked out
             ' from nodes k-2, k-1 and k.
             wGetMap.ActSize = wGetMap.ActSize + 1
 
             If wGetMap.ActSize > 2 Then
-                eid = wGetMap.FindBlock(wGetMap.NodeToEdge(wGetMap.iPathNode(wGetMap.iPathNodeSize - 1), wGetMap.iPathNode(wGetMap.iPathNodeSize)))
+                iBlock = wGetMap.FindBlock(wGetMap.NodeToEdge(wGetMap.iPathNode(wGetMap.iPathNodeSize - 1), wGetMap.iPathNode(wGetMap.iPathNodeSize)))
 
-                If eid > 0 Then
+                If iBlock > 0 Then
                     ' the node is connected to a block which is being realized
                     wGetMap.Act(wGetMap.ActSize) = wGetMap.getTurn(wGetMap.iPathNode(wGetMap.iPathNodeSize - 2), wGetMap.iPathNode(wGetMap.iPathNodeSize - 1), wGetMap.iPathNode(wGetMap.iPathNodeSize))
-                    ' A lowercase action marks a leg whose edge holds a blockage. BlockFlags(eid)
+                    ' A lowercase action marks a leg whose edge holds a blockage. BlockFlags(iBlock)
                     ' = 1 then shows that blockage filled on the map.
                     wGetMap.Act(wGetMap.ActSize) = wGetMap.Act(wGetMap.ActSize).ToLower()
                     txtActDisp.Text = txtActDisp.Text + ", " + wGetMap.Act(wGetMap.ActSize)
-                    wGetMap.BlockFlags(eid) = 1
+                    wGetMap.BlockFlags(iBlock) = 1
                 Else
                     wGetMap.Act(wGetMap.ActSize) = wGetMap.getTurn(wGetMap.iPathNode(wGetMap.iPathNodeSize - 2), wGetMap.iPathNode(wGetMap.iPathNodeSize - 1), wGetMap.iPathNode(wGetMap.iPathNodeSize))
                     ' getTurn returns "-" when there is no usable turn. The step is still
@@ -452,13 +450,13 @@ Public Class Form1
                 End If
 
             ElseIf wGetMap.ActSize = 2 Then
-                eid = wGetMap.FindBlock(wGetMap.NodeToEdge(wGetMap.iPathNode(1), wGetMap.iPathNode(2)))
+                iBlock = wGetMap.FindBlock(wGetMap.NodeToEdge(wGetMap.iPathNode(1), wGetMap.iPathNode(2)))
 
-                If eid > 0 Then
+                If iBlock > 0 Then
                     ' the node is connected to a block which is being realized
                     wGetMap.Act(wGetMap.ActSize) = "f"
                     txtActDisp.Text = txtActDisp.Text + ", f"
-                    wGetMap.BlockFlags(eid) = 1
+                    wGetMap.BlockFlags(iBlock) = 1
                 Else
                     wGetMap.Act(wGetMap.ActSize) = "F"
                     txtActDisp.Text = txtActDisp.Text + ", F"
@@ -490,15 +488,15 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' ToolBar1.Buttons(6) is the firmware upload button. Passing True disables it.
+    ''' Passing True disables the firmware upload button.
     ''' </summary>
     Private Sub LockFunction(ByVal flag As Boolean)
         'locks function in the program such as unable to upload to robot etc if map is invalid
         If flag = False Then
-            ToolBar1.Buttons(6).Enabled = True
+            tbbUploadFirmware.Enabled = True
 
         Else
-            ToolBar1.Buttons(6).Enabled = False
+            tbbUploadFirmware.Enabled = False
         End If
     End Sub
 
