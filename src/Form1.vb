@@ -206,8 +206,8 @@ Public Class Form1
             edgeLen = Math.Sqrt(vecX * vecX + vecY * vecY + vecZ * vecZ)
             vecX = vecX / edgeLen
             vecY = vecY / edgeLen
-            X2 = wGetMap.Map(wGetMap.Edges(wGetMap.Blocks(i).e).b).x + vecX * wGetMap.Blocks(i).d
-            Y2 = wGetMap.Map(wGetMap.Edges(wGetMap.Blocks(i).e).b).y + vecY * wGetMap.Blocks(i).d
+            X2 = wGetMap.Map(nodeB).x + vecX * wGetMap.Blocks(i).d
+            Y2 = wGetMap.Map(nodeB).y + vecY * wGetMap.Blocks(i).d
             rectNode.X = offsetx + CInt(Math.Round(ratiox * (X2 - minX), 0)) - 8
             rectNode.Y = dy - CInt(Math.Round(ratioy * (Y2 - minY), 0)) - 8
             ' A flag of 0 draws an outlined red square. A flag set by the current path draws a
